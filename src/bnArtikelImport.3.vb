@@ -103,7 +103,7 @@ Partial Public Class bnArtikelImport
 
             While strZeile IsNot Nothing
 
-                sb.AppendLine(strZeile)
+                sb.Append(strZeile & vbNewLine)
 
                 strZeile = sr.ReadLine
 
