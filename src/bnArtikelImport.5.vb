@@ -487,6 +487,7 @@ Partial Public Class bnArtikelImport
     Private Sub tb_Katalogauswahl_Click(sender As Object, e As EventArgs) Handles tb_Katalogauswahl.Click
         Dim itm As New ClsKatverwaltungSrvItem
         itm.Kuerzel = Me.tb_Katalogauswahl.Text
+        itm.PfadA = _artikelDbPfadA
 
         Using kv As New clsKatVerwaltung
             kv.Init(clsBnNETInit.AppPath, clsBnNETInit.LoginInfo, clsBnNETInit.EigeneGrundDaten)

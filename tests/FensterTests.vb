@@ -23,4 +23,56 @@ Public Class FensterTests
                 End Using
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Dateiauswahl_merkt_den_Pfad_bereitet_die_Datei_auf_und_Abbrechen_leert_das_Feld()
+        AufUiThread(
+            Sub()
+                Dim datei = Csv("auswahl.csv", "Nr;Text;Preis €" & vbLf & "1;a;2,00 €")
+                Using fenster = Starten()
+                    Using New Dialoge(Dialoge.Datei(datei))
+                        Klicken(fenster.tb_csv)
+                    End Using
+                    Assert.Equal(datei, fenster.tb_csv.Text)
+                    Dim gespeichert As String = Nothing
+                    clsBnNETRegistry.ValueFromRegistry(gespeichert, "BnArtikelImport", "Letzter_Pfad")
+                    Assert.Equal(datei, gespeichert)
+                    ' The copy ends each line with CR LF, and the euro sign is written out.
+                    Assert.Equal({"Nr", "Text", "Preis EUR"},
+                                 fenster.dgv_Artikeldaten.Rows.Cast(Of DataGridViewRow).Select(Function(z) CStr(z.Cells("colCSV").Value)))
+
+                    Using New Dialoge(Dialoge.Knopf("Cancel"))
+                        Klicken(fenster.tb_csv)
+                    End Using
+                    Assert.Equal("", fenster.tb_csv.Text)
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Hilfe_nennt_Programmteil_und_Thema()
+        AufUiThread(
+            Sub()
+                Using fenster = Starten(), dialoge As New Dialoge
+                    Statusknopf(fenster, "Hilfe")
+                    Assert.Contains("bnnetArtikel", dialoge.Meldungen.Single)
+                    Assert.Contains("artikelimport-aus-excel", dialoge.Meldungen.Single)
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Schliessen_speichert_die_Herstellernummer_Option_und_beendet()
+        AufUiThread(
+            Sub()
+                Using fenster = Starten()
+                    fenster.cb_Herstellernummer.Checked = True
+                    fenster.btn_Schließen.PerformClick()
+                    Dim gespeichert = False
+                    clsBnNETRegistry.ValueFromRegistry(gespeichert, "BnArtikelImport", "ImportAufBasisHerstellernummer")
+                    Assert.True(gespeichert)
+                    Assert.True(fenster.IsDisposed)
+                End Using
+            End Sub)
+    End Sub
 End Class

@@ -1,3 +1,4 @@
+Imports System.Collections.Concurrent
 Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
@@ -95,19 +96,36 @@ Friend Module Oberflaeche
     Public ReadOnly Datenbank As String = Path.Combine(Programmordner, "Test.db")
     Public ReadOnly Ablage As String = Path.Combine(Path.GetTempPath, "bnArtikelImport-Tests")
 
-    ''' <summary>Runs a test on a UI thread of its own and hands on what failed there.</summary>
-    Public Sub AufUiThread(test As Action)
-        Dim fehler As ExceptionDispatchInfo = Nothing
+    Private ReadOnly Auftraege As New BlockingCollection(Of Action)
+    Private ReadOnly UiThread As Thread = UiThreadStarten()
+
+    ''' <summary>Mono's WinForms posts the worker's events to the first thread that made a control: every test runs there.</summary>
+    Private Function UiThreadStarten() As Thread
         Dim ui As New Thread(Sub()
-                                 Try
-                                     test()
-                                 Catch ex As Exception
-                                     fehler = ExceptionDispatchInfo.Capture(ex)
-                                 End Try
-                             End Sub)
+                                 For Each auftrag In Auftraege.GetConsumingEnumerable
+                                     auftrag()
+                                 Next
+                             End Sub) With {.IsBackground = True}
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
-        ui.Join()
+        Return ui
+    End Function
+
+    ''' <summary>Runs a test on the UI thread and hands on what failed there.</summary>
+    Public Sub AufUiThread(test As Action)
+        Dim fehler As ExceptionDispatchInfo = Nothing
+        Using fertig As New ManualResetEventSlim
+            Auftraege.Add(Sub()
+                              Try
+                                  test()
+                              Catch ex As Exception
+                                  fehler = ExceptionDispatchInfo.Capture(ex)
+                              Finally
+                                  fertig.Set()
+                              End Try
+                          End Sub)
+            fertig.Wait()
+        End Using
         fehler?.Throw()
     End Sub
 
@@ -115,7 +133,8 @@ Friend Module Oberflaeche
     Public Sub Warten(bedingung As Func(Of Boolean))
         Dim ende = Date.Now.AddSeconds(60)
         While Not bedingung()
-            If Date.Now > ende Then Throw New TimeoutException("Das Fenster hat nicht wie erwartet reagiert.")
+            If Date.Now > ende Then Throw New TimeoutException("Das Fenster hat nicht wie erwartet reagiert. Offen: " &
+                                                               String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Text & "/" & f.Visible)))
             Application.DoEvents()
             Thread.Sleep(20)
         End While
@@ -198,11 +217,11 @@ Friend Module Oberflaeche
 
     ''' <summary>Chooses catalogue TEST, clicks Import and waits for the closing message, which it answers No.</summary>
     Public Function Importieren(fenster As Hauptfenster) As Dialoge
-        Dim dialoge As New Dialoge(Dialoge.Katalog("TEST"))
-        Klicken(fenster.tb_Katalogauswahl)
-        fenster.btn_Import.PerformClick()
-        Warten(Function() fenster.btn_Import.Visible AndAlso fenster.btn_Schließen.Enabled)
-        dialoge.Dispose()
-        Return dialoge
+        Using dialoge As New Dialoge(Dialoge.Katalog("TEST"))
+            Klicken(fenster.tb_Katalogauswahl)
+            fenster.btn_Import.PerformClick()
+            Warten(Function() fenster.btn_Import.Visible AndAlso fenster.btn_Schließen.Enabled)
+            Return dialoge
+        End Using
     End Function
 End Module
