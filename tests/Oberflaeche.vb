@@ -167,6 +167,7 @@ Friend Module Oberflaeche
     ''' <summary>A new catalogue database from the schema, listed as catalogue TEST, and no log left.</summary>
     Public Sub NeueDatenbank(ParamArray anweisungen As String())
         File.Delete(Datenbank)
+        File.Delete(Path.Combine(Programmordner, "Grunddaten.txt"))
         File.WriteAllText(Path.Combine(Programmordner, "Kataloge.txt"), "TEST;Test.db" & vbCrLf & "ZWEI;Zwei.db" & vbCrLf)
         For Each alt In Directory.GetFiles(Path.GetDirectoryName(Logdatei("")))
             File.Delete(alt)
