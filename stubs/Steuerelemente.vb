@@ -36,6 +36,16 @@ Namespace ALVEDOR.Basics.Controls.bnNETForm
             AddHandler _hilfe.Click, Sub() RaiseEvent bnButtonClicked(enuButton.Help)
         End Sub
 
+        ''' <summary>Mono sizes an auto-sized window by its unanchored controls alone, which would hide the
+        ''' right-anchored buttons under the grid: the window keeps its designed size.</summary>
+        Public Shadows Property AutoSize As Boolean
+
+        ''' <summary>The status strip goes below the designed controls.</summary>
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            ClientSize = New Size(ClientSize.Width, ClientSize.Height + _statusStrip.Height)
+            MyBase.OnLoad(e)
+        End Sub
+
         Public Property bnStatusProgressText As String
             Get
                 Return _statusText.Text
@@ -175,6 +185,7 @@ Namespace ALVEDOR.Common.Controls.bnNETControls
         Public Sub New()
             Controls.AddRange(New Control() {_textBox, _button})
             AddHandler _button.Click, Sub() OnClick(EventArgs.Empty)
+            AddHandler _textBox.Click, Sub() OnClick(EventArgs.Empty)
         End Sub
 
         Public Overrides Property Text As String
