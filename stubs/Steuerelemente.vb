@@ -63,7 +63,7 @@ Namespace ALVEDOR.Basics.Controls.bnNETForm
             Set(value As enuStatusProgress)
                 _statusProgress = value
                 _progressBar.Visible = value <> enuStatusProgress.Aus
-                _abbrechen.Visible = value <> enuStatusProgress.Aus AndAlso _abbrechenSichtbar
+                _abbrechen.Visible = _statusProgress <> enuStatusProgress.Aus AndAlso _abbrechenSichtbar
             End Set
         End Property
 
@@ -73,7 +73,7 @@ Namespace ALVEDOR.Basics.Controls.bnNETForm
             End Get
             Set(value As Boolean)
                 _abbrechenSichtbar = value
-                _abbrechen.Visible = value AndAlso _statusProgress <> enuStatusProgress.Aus
+                _abbrechen.Visible = _statusProgress <> enuStatusProgress.Aus AndAlso _abbrechenSichtbar
             End Set
         End Property
 

@@ -142,7 +142,6 @@ Friend Module Oberflaeche
 
     ''' <summary>Starts the window as the program does, with this CSV file as the last one read.</summary>
     Public Function Starten(Optional csv As String = "", Optional herstellernummer As Boolean = False) As Hauptfenster
-        Directory.CreateDirectory(Ablage)
         clsBnNETRegistry.ValueToRegistry(csv, "BnArtikelImport", "Letzter_Pfad")
         clsBnNETRegistry.ValueToRegistry(CStr(herstellernummer), "BnArtikelImport", "ImportAufBasisHerstellernummer")
         Dim fenster As New Hauptfenster
