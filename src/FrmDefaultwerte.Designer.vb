@@ -183,7 +183,7 @@ Partial Class FrmDefaultwerte
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AutoSize = True
-        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowOnly
         Me.CancelButton = Me.btn_KonfSchließen
         Me.ClientSize = New System.Drawing.Size(420, 139)
         Me.Controls.Add(Me.cboArbeitszeitMerker)
