@@ -45,8 +45,8 @@ Public Class FrmDefaultwerte
     Private Sub tb_Rabatt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb_Rabatt.KeyPress
         Dim KeyAscii As Integer
         KeyAscii = Asc(e.KeyChar)
-        ' Same filter as Kostenart.
-        If (((KeyAscii < 48 OrElse KeyAscii > 57) AndAlso KeyAscii <> 8) AndAlso KeyAscii <> 32) Then
+        ' Same filter as Kostenart, and the decimal comma (44) gets through as well.
+        If (((KeyAscii < 48 OrElse KeyAscii > 57) AndAlso KeyAscii <> 8) AndAlso KeyAscii <> 32 AndAlso KeyAscii <> 44) Then
             e.Handled = True
         End If
     End Sub

@@ -129,6 +129,7 @@ Partial Public Class bnArtikelImport
                         ' click resets them.
                         If Not _indexArtikelnummer = -1 Then
                             MsgBox("""Artikelnummer"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexArtikelnummer = index
@@ -136,6 +137,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Kurztext 1" Then
                         If Not _indexKurztext1 = -1 Then
                             MsgBox("""Kurztext 1"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexKurztext1 = index
@@ -143,6 +145,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Kurztext 2" Then
                         If _indexKurztext2 <> -1 Then
                             MsgBox("""Kurztext 2"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexKurztext2 = index
@@ -150,6 +153,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Kostenart" Then
                         If _indexKostenart <> -1 Then
                             MsgBox("""Kostenart"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexKostenart = index
@@ -157,6 +161,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Mwst" Then
                         If _indexMwst <> -1 Then
                             MsgBox("""Mwst"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexMwst = index
@@ -164,6 +169,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Mengeneinheit" Then
                         If _indexMengeneinheit <> -1 Then
                             MsgBox("""Mengeneinheit"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexMengeneinheit = index
@@ -171,6 +177,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Nettopreis" Then
                         If _indexNettoPreis <> -1 Then
                             MsgBox("""Nettopreis"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexNettoPreis = index
@@ -178,6 +185,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Rabattgruppe" Then
                         If _indexRabattgruppe <> -1 Then
                             MsgBox("""Rabattgruppe"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexRabattgruppe = index
@@ -185,6 +193,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Bruttopreis" Then
                         If _indexBruttoPreis <> -1 Then
                             MsgBox("""Bruttopreis"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexBruttoPreis = index
@@ -192,6 +201,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "VK 1" Then
                         If _indexVk1 <> -1 Then
                             MsgBox("""VK 1"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexVk1 = index
@@ -199,6 +209,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "VK 2" Then
                         If _indexVk2 <> -1 Then
                             MsgBox("""VK 2"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexVk2 = index
@@ -206,6 +217,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "VK 3" Then
                         If _indexVk3 <> -1 Then
                             MsgBox("""VK 3"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexVk3 = index
@@ -213,6 +225,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Sonder-EK" Then
                         If _indexSonderEk <> -1 Then
                             MsgBox("""Sonder-EK"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexSonderEk = index
@@ -220,6 +233,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Rabatt" Then
                         If _indexRabatt <> -1 Then
                             MsgBox("""Rabatt"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexRabatt = index
@@ -227,6 +241,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Gewicht" Then
                         If _indexGewicht <> -1 Then
                             MsgBox("""Gewicht"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexGewicht = index
@@ -234,6 +249,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Hauptwarengruppe" Then
                         If _indexHauptwarengruppe <> -1 Then
                             MsgBox("""Hauptwarengruppe"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexHauptwarengruppe = index
@@ -241,6 +257,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Warengruppe" Then
                         If _indexWarengruppe <> -1 Then
                             MsgBox("""Warengruppe"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexWarengruppe = index
@@ -248,6 +265,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Matchcode" Then
                         If _indexMatchcode <> -1 Then
                             MsgBox("""Matchcode"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexMatchcode = index
@@ -255,6 +273,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Alternativ - Artikelnummer" Then
                         If _indexAlternativNr <> -1 Then
                             MsgBox("""Alternativ - Artikelnummer"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexAlternativNr = index
@@ -262,6 +281,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Herstellernummer" Then
                         If _indexHerstellernummer <> -1 Then
                             MsgBox("""Herstellernummer"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexHerstellernummer = index
@@ -269,6 +289,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Herstellertype" Then
                         If _indexHerstellertype <> -1 Then
                             MsgBox("""Herstellertype"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexHerstellertype = index
@@ -276,6 +297,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "EAN - Nummer" Then
                         If _indexEanNr <> -1 Then
                             MsgBox("""EAN - Nummer"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexEanNr = index
@@ -283,6 +305,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Anbindnummer" Then
                         If _indexAnbindNr <> -1 Then
                             MsgBox("""Anbindnummer"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexAnbindNr = index
@@ -290,6 +313,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Mindestverpackungsmenge" Then
                         If _indexMindestverpackungsmenge <> -1 Then
                             MsgBox("""Mindestverpackungsmenge"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexMindestverpackungsmenge = index
@@ -297,6 +321,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Langtext" Then
                         If _indexLangtext <> -1 Then
                             MsgBox("""Langtext"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexLangtext = index
@@ -304,6 +329,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Lagermerker" Then
                         If _indexLagermerker <> -1 Then
                             MsgBox("""Lagermerker"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexLagermerker = index
@@ -311,6 +337,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Intrastatnummer" Then
                         If _indexIntrastat <> -1 Then
                             MsgBox("""Intrastatnummer"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexIntrastat = index
@@ -318,6 +345,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Richtpreis" Then
                         If _indexRichtpreis <> -1 Then
                             MsgBox("""Richtpreis"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexRichtpreis = index
@@ -325,6 +353,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Zubehörpreis" Then
                         If _indexZubehoer <> -1 Then
                             MsgBox("""Zubehörpreis"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexZubehoer = index
@@ -332,6 +361,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "VK Zubehör" Then
                         If _indexVkZubehoer <> -1 Then
                             MsgBox("""VK Zubehör"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexVkZubehoer = index
@@ -339,6 +369,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Preiseinheit" Then
                         If _indexPreiseh <> -1 Then
                             MsgBox("""Preiseinheit"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexPreiseh = index
@@ -346,6 +377,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Montagezeit" Then
                         If _indexMontageZt <> -1 Then
                             MsgBox("""Montagezeit"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexMontageZt = index
@@ -353,6 +385,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Werkstattzeit" Then
                         If _indexWerkstattZt <> -1 Then
                             MsgBox("""Werkstattzeit"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexWerkstattZt = index
@@ -360,6 +393,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "VK Montage" Then
                         If _indexVkMontage <> -1 Then
                             MsgBox("""VK Montage"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexVkMontage = index
@@ -367,6 +401,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "VK Werkstatt" Then
                         If _indexVkWerkstatt <> -1 Then
                             MsgBox("""VK Werkstatt"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexVkWerkstatt = index
@@ -374,6 +409,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Laden VK" Then
                         If _indexLadenVk <> -1 Then
                             MsgBox("""Laden VK"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexLadenVk = index
@@ -381,6 +417,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Katalogseite" Then
                         If _indexKatalogseite <> -1 Then
                             MsgBox("""Katalogseite"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexKatalogseite = index
@@ -388,6 +425,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Zustand" Then
                         If _indexZustand <> -1 Then
                             MsgBox("""Zustand"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexZustand = index
@@ -395,6 +433,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Referenznummer" Then
                         If _indexRefnr <> -1 Then
                             MsgBox("""Referenznummer"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexRefnr = index
@@ -402,6 +441,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Referenzkürzel" Then
                         If _indexRefkz <> -1 Then
                             MsgBox("""Referenzkürzel"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexRefkz = index
@@ -409,6 +449,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Umrechnungsfaktor" Then
                         If _indexUmrechnungsfaktor <> -1 Then
                             MsgBox("""Umrechnungsfaktor"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexUmrechnungsfaktor = index
@@ -416,6 +457,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "kalkulierte Einheit" Then
                         If _indexKalkulEh <> -1 Then
                             MsgBox("""kalkulierte Einheit"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexKalkulEh = index
@@ -423,6 +465,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Alternativ - Erstellerkürzel" Then
                         If _indexAltkz <> -1 Then
                             MsgBox("""Alternativ - Erstellerkürzel"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexAltkz = index
@@ -430,6 +473,7 @@ Partial Public Class bnArtikelImport
                     ElseIf .Cells.Item(1).Value.ToString = "Hersteller - Erstellerkürzel" Then
                         If _indexHerstkz <> -1 Then
                             MsgBox("""Hersteller - Erstellerkürzel"" wurde mehrfach ausgewählt")
+                            btn_Schließen.Enabled = True
                             Exit Sub
                         End If
                         _indexHerstkz = index

@@ -61,7 +61,8 @@ Partial Public Class bnArtikelImport
 
                     Einlesen()
 
-                    btn_Import.Enabled = True
+                    ' Einlesen shows its own errors and clears the path box when it fails.
+                    btn_Import.Enabled = tb_csv.Text <> String.Empty
 
                 Catch ex As Exception
 
@@ -99,11 +100,13 @@ Partial Public Class bnArtikelImport
         ' copy.
         Using sr As New System.IO.StreamReader(tb_csv.Text, System.Text.Encoding.Default)
 
-            Dim strZeile As String = sr.ReadLine
+            ' The whole text is read at once, so a bare line feed inside a record is still there for
+            ' the replacements below; the loop then ends after its first pass.
+            Dim strZeile As String = sr.ReadToEnd
 
             While strZeile IsNot Nothing
 
-                sb.Append(strZeile & vbNewLine)
+                sb.Append(strZeile)
 
                 strZeile = sr.ReadLine
 

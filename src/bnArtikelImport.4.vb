@@ -138,7 +138,7 @@ Partial Public Class bnArtikelImport
                                 ' The row is left on the first forbidden character found, so at
                                 ' most one log entry is written per row for this check.
                                 For Each vz In verboteneZeichen
-                                    If artNr.IndexOf(CStr(vz), StringComparison.CurrentCultureIgnoreCase) > 0 Then
+                                    If artNr.IndexOf(CStr(vz), StringComparison.CurrentCultureIgnoreCase) >= 0 Then
                                         AnzahlSemikolon = Nothing
                                         Logfile("Zeile " & zeile & ", Spalte " & _indexArtikelnummer + 1 & " (Verbotenes Zeichen in Artikelnummer): " & datensatz)
                                         If cb_Fehlernein.Checked = True Then
@@ -177,7 +177,7 @@ Partial Public Class bnArtikelImport
                                 If String.IsNullOrEmpty(datensatzArray(_indexHerstellernummer)) Then
                                     Logfile("Zeile " & zeile & ", Spalte " & _indexHerstellernummer + 1 & " (Fehlerhafte Herstellernummer): " & datensatz)
                                     Exit Sub
-                                ElseIf datensatzArray(_indexHerstellernummer).Length > 35 Then
+                                ElseIf datensatzArray(_indexHerstellernummer).Length > 35 AndAlso Not (ALVEDOR.Basics.IniConnect.IniFiles.BnControlIni.Artikelverwaltung.HerstellerNummerLang = "1" And _artikelDbPfadA.ToUpper.StartsWith("SQL")) Then
                                     AnzahlSemikolon = Nothing
                                     Logfile("Zeile " & zeile & ", Spalte " & _indexHerstellernummer + 1 & " (Fehlerhafte Herstellernummer): " & datensatz)
                                     If cb_Fehlernein.Checked = True Then
@@ -577,7 +577,7 @@ Partial Public Class bnArtikelImport
                         If _indexArtikelnummer = -1 Then
                             pu_artikel.Artikelnummer = String.Empty
                         ElseIf datensatzArray(_indexArtikelnummer).Length <= artnrLänge Then
-                            pu_artikel.Artikelnummer = datensatzArray(_indexArtikelnummer)
+                            pu_artikel.Artikelnummer = LTrim(datensatzArray(_indexArtikelnummer))
                         Else
                             AnzahlSemikolon = Nothing
                             Logfile("Zeile " & zeile & ", Spalte " & _indexArtikelnummer + 1 & " (Fehlerhafte Artikelnummer): " & datensatz)
@@ -597,14 +597,14 @@ Partial Public Class bnArtikelImport
                         If _indexHerstellernummer = -1 Then
                             pu_artikel.Herstellernummer = String.Empty
                         ElseIf datensatzArray(_indexHerstellernummer).Length <= 35 Then
-                            pu_artikel.Herstellernummer = datensatzArray(_indexHerstellernummer)
+                            pu_artikel.Herstellernummer = LTrim(datensatzArray(_indexHerstellernummer))
                         Else
                             ' A manufacturer number over 35 characters is accepted only when
                             ' HerstellerNummerLang is "1" and the article database path starts
                             ' with "SQL", compared case-insensitively. In that case no upper limit
                             ' is applied here.
                             If ALVEDOR.Basics.IniConnect.IniFiles.BnControlIni.Artikelverwaltung.HerstellerNummerLang = "1" And _artikelDbPfadA.ToUpper.StartsWith("SQL") Then
-                                pu_artikel.Herstellernummer = datensatzArray(_indexHerstellernummer)
+                                pu_artikel.Herstellernummer = LTrim(datensatzArray(_indexHerstellernummer))
                             Else
                                 AnzahlSemikolon = Nothing
                                 Logfile("Zeile " & zeile & ", Spalte " & _indexHerstellernummer + 1 & " (Fehlerhafte Herstellernummer): " & datensatz)
@@ -1126,7 +1126,7 @@ Partial Public Class bnArtikelImport
                         ElseIf String.IsNullOrWhiteSpace(datensatzArray(_indexKalkulEh)) Then
                             pu_artikel.KalkulEh = mengeneinheitInfo
                         Else
-                            If datensatzArray(_indexKalkulEh).Length > 4 And cb_Fehlernein.Checked = False Then
+                            If datensatzArray(_indexKalkulEh).Length > 4 Then
                                 AnzahlSemikolon = Nothing
                                 Logfile("Zeile " & zeile & ", Spalte " & _indexKalkulEh + 1 & " (Fehlerhafte kalkulierte Einheit): " & datensatz)
                                 If cb_Fehlernein.Checked = True Then

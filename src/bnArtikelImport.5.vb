@@ -43,12 +43,13 @@ Partial Public Class bnArtikelImport
         DbÖffnen()
         Try
             If _dbConn.OpenType = clsConnDB.enumOpenType.SQL Then
-                ' The insert trigger on ArtSatzB stays off for the whole import. It is only
-                ' switched back on at the end of the Try block.
+                ' The insert trigger on ArtSatzB stays off for the whole import. It is switched
+                ' back on at the end of the Try block below, or in its Catch after an error.
                 _dbConn.ExecuteSQL("DISABLE TRIGGER ArtSatzB_ITrig ON ArtSatzB")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            DbSchließen()
             Throw
         End Try
 
@@ -111,6 +112,9 @@ Partial Public Class bnArtikelImport
             clsBnNETErrorLog.Init(_init)
             clsBnNETErrorLog.ErrorLog(ex, Me.Text, strMessage, MessageBoxIcon.Error)
             clsBnNETErrorLog.Dispose()
+            If _dbConn.OpenType = clsConnDB.enumOpenType.SQL Then
+                _dbConn.ExecuteSQL("ENABLE TRIGGER ArtSatzB_ITrig ON ArtSatzB")
+            End If
             Throw
         Finally
             ' DbÖffnen runs before this Try, so a failed open never reaches this close.
@@ -459,7 +463,7 @@ Partial Public Class bnArtikelImport
             ElseIf rs.RecordCount <> 0 And cb_Langtextja.Checked = True Then
                 'Datensatz editieren
                 rs.Edit()
-            ElseIf rs.RecordCount <> 0 And cb_Langtextnein.Checked = False Then
+            ElseIf rs.RecordCount <> 0 And cb_Langtextnein.Checked = True Then
                 'Datensatz schon vorhanden, deshalb Logfile bearbeitung
                 Logfile("T" & artikeldatensatz.Artikelnummer)
                 Exit Sub

@@ -126,7 +126,7 @@ Public Class DialogTests
                     End Using
                 End Using
                 Assert.Equal("1 ", kostenart)
-                Assert.Equal("45", rabatt)
+                Assert.Equal("4,5", rabatt)
                 Assert.Equal("kg", mengeneinheit)
             End Sub)
     End Sub

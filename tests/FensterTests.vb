@@ -28,7 +28,7 @@ Public Class FensterTests
     Public Sub Dateiauswahl_merkt_den_Pfad_bereitet_die_Datei_auf_und_Abbrechen_leert_das_Feld()
         AufUiThread(
             Sub()
-                Dim datei = Csv("auswahl.csv", "Nr;Text;Preis €" & vbLf & "1;a;2,00 €")
+                Dim datei = Csv("auswahl.csv", "Nr;Text" & vbLf & "lang;Preis €", "1;a;2,00 €")
                 Using fenster = Starten()
                     Using New Dialoge(Dialoge.Datei(datei))
                         Klicken(fenster.tb_csv)
@@ -37,8 +37,8 @@ Public Class FensterTests
                     Dim gespeichert As String = Nothing
                     clsBnNETRegistry.ValueFromRegistry(gespeichert, "BnArtikelImport", "Letzter_Pfad")
                     Assert.Equal(datei, gespeichert)
-                    ' The copy ends each line with CR LF, and the euro sign is written out.
-                    Assert.Equal({"Nr", "Text", "Preis EUR"},
+                    ' A bare line feed inside a record becomes a space, and the euro sign is written out.
+                    Assert.Equal({"Nr", "Text lang", "Preis EUR"},
                                  fenster.dgv_Artikeldaten.Rows.Cast(Of DataGridViewRow).Select(Function(z) CStr(z.Cells("colCSV").Value)))
 
                     Using New Dialoge(Dialoge.Knopf("Cancel"))

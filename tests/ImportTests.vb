@@ -78,7 +78,7 @@ Public Class ImportTests
                                   "Wenn in eine Access-Datenbank importiert wurde, muss die Datenbank im Anschluss komprimiert werden!" & vbCrLf &
                                   "Wollen Sie die Log-Datei jetzt öffnen?"}, Importieren(fenster).Meldungen)
                     Assert.Equal({"alt", 1.0, "alter Text"}, {Wert("SELECT Kurztext1 FROM ARTSATZA"), Wert("SELECT NettoPreis FROM ARTSATZB"), Wert("SELECT Langtext FROM LANGTEXT")})
-                    Assert.Equal({"4711", "Artikelnummer: 4711"}, File.ReadAllLines(Logdatei("bnArtikelImport_Datei.log")))
+                    Assert.Equal({"4711", "Artikelnummer: 4711", "T4711"}, File.ReadAllLines(Logdatei("bnArtikelImport_Datei.log")))
 
                     fenster.cb_Langtextnein.Checked = False
                     fenster.cb_überspringen.Checked = False
@@ -131,6 +131,7 @@ Public Class ImportTests
                         Ankreuzen(fenster.cb_Fehlerja)
                         Zuordnen(fenster, "Artikelnummer", "Kurztext 1", "Artikelnummer")
                         fenster.btn_Import.PerformClick()
+                        Assert.True(fenster.btn_Schließen.Enabled)
                         Zuordnen(fenster, "Herstellernummer", "Kurztext 1", Nothing)
                         fenster.btn_Import.PerformClick()
                         fenster.cb_Herstellernummer.Checked = True
@@ -153,7 +154,7 @@ Public Class ImportTests
     Public Sub Fehlerhafte_Zeilen_werden_protokolliert_und_uebersprungen_oder_beenden_den_Import()
         AufUiThread(
             Sub()
-                Dim datei = Csv("fehler.csv", "1;1,00", "2;abc", "3;3,00", "4;5;6", "5$x;1,00", ";2,00")
+                Dim datei = Csv("fehler.csv", "1;1,00", "2;abc", "3;3,00", "4;5;6", "5$x;1,00", ";2,00", "$7;1,00")
                 NeueDatenbank()
                 Using fenster = Starten(datei)
                     Zuordnen(fenster, "Artikelnummer", "Nettopreis")
@@ -162,7 +163,8 @@ Public Class ImportTests
                     Assert.Equal({"Zeile 2, Spalte 2 (Fehlerhafter Nettopreis): 2;abc",
                                   "4: Falsche Anzahl Semikolon (erwartete Anzahl: 1): 4;5;6",
                                   "Zeile 5, Spalte 1 (Verbotenes Zeichen in Artikelnummer): 5$x;1,00",
-                                  "Zeile 6, Spalte 1 (Fehlerhafte Artikelnummer): ;2,00"}, File.ReadAllLines(Logdatei("bnArtikelImport_Datei.log")))
+                                  "Zeile 6, Spalte 1 (Fehlerhafte Artikelnummer): ;2,00",
+                                  "Zeile 7, Spalte 1 (Verbotenes Zeichen in Artikelnummer): $7;1,00"}, File.ReadAllLines(Logdatei("bnArtikelImport_Datei.log")))
                     Assert.Equal(2L, Wert("SELECT COUNT(*) FROM ARTSATZA WHERE Artikelnummer IN ('1', '3')"))
                     Assert.Equal(2L, Wert("SELECT COUNT(*) FROM ARTSATZA"))
 
