@@ -61,7 +61,7 @@ Public Class FrmDefaultwerte
         End If
     End Sub
 
-    Private Sub frmEinstellungen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmDefaultwerte_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.MinimizeBox = False
             Using bnNETGrdSrv As New clsBnNETGrdSrv(clsBnNETInit.AppPath, _

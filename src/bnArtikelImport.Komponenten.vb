@@ -524,7 +524,7 @@ Partial Public Class bnArtikelImport
     ''' Bound to a click on the path text box. If the box already holds a path, the dialog opens in
     ''' that file's folder with the file preselected; otherwise it starts on the desktop.
     ''' </summary>
-    Private Sub btn_csv_Click(sender As Object, e As EventArgs) Handles tb_csv.Click
+    Private Sub tb_csv_Click(sender As Object, e As EventArgs) Handles tb_csv.Click
 
         If Not String.IsNullOrWhiteSpace(tb_csv.Text) Then
 
