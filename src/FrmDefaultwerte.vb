@@ -90,8 +90,8 @@ Public Class FrmDefaultwerte
 
                 'Rabatt
                 If bnNETGrdSrv.Lesen("ArtI003", enumFeldtyp.enuString) = String.Empty Then
-                    ' CStr(0.0) yields "0", not the designer's "0,00".
-                    Me.tb_Rabatt.Text = CStr(0.0)
+                    ' The default is "0", not the designer's "0,00".
+                    Me.tb_Rabatt.Text = "0"
                 Else
                     Me.tb_Rabatt.Text = bnNETGrdSrv.Lesen("ArtI003", enumFeldtyp.enuString)
                 End If

@@ -32,10 +32,10 @@ Partial Public Class bnArtikelImport
                 mengeneinheitInfo = gs.Lesen("ArtI002", enumFeldtyp.Txt)
             End If
             If gs.Lesen("ArtI003", enumFeldtyp.Txt) = String.Empty Then
-                ' CStr(0.0) yields "0". The value is turned back into a Double with CDbl for each
-                ' row, so a stored value must be numeric text in the current culture. Otherwise
-                ' CDbl throws on the first row that needs the default.
-                rabattInfo = CStr(0.0)
+                ' The value is turned back into a Double with CDbl for each row, so a stored
+                ' value must be numeric text in the current culture. Otherwise CDbl throws on the
+                ' first row that needs the default.
+                rabattInfo = "0"
             Else
                 rabattInfo = gs.Lesen("ArtI003", enumFeldtyp.Txt)
             End If
@@ -77,7 +77,7 @@ Partial Public Class bnArtikelImport
                 zeile += 1
                 Dim datensatz As String = sr.ReadLine()
                 For Each zeichen In datensatz
-                    If CStr(zeichen) = ";" Then
+                    If zeichen = ";"c Then
                         AnzahlSemikolon += 1
                     End If
                 Next
@@ -93,7 +93,7 @@ Partial Public Class bnArtikelImport
                     End If
                     Dim pu_artikel As New Artikeldatensatz
                     Dim datensatzArray As New List(Of String)
-                    datensatzArray.AddRange(datensatz.Split(CChar(";")))
+                    datensatzArray.AddRange(datensatz.Split(";"c))
                     Dim artnrLänge As Integer
 
                     ' The article number limit is 40 characters when the INI flag
@@ -258,9 +258,9 @@ Partial Public Class bnArtikelImport
                     Try
                         ' An unmapped or empty VAT column gives 0.
                         If _indexMwst = -1 Then
-                            pu_artikel.Mwst = CSng(0.0)
+                            pu_artikel.Mwst = 0
                         ElseIf String.IsNullOrEmpty(datensatzArray(_indexMwst)) Then
-                            pu_artikel.Mwst = CSng(0.0)
+                            pu_artikel.Mwst = 0
                         ElseIf IsNumeric(datensatzArray(_indexMwst)) = True Then
                             pu_artikel.Mwst = CSng(datensatzArray(_indexMwst))
                         Else
@@ -490,9 +490,9 @@ Partial Public Class bnArtikelImport
                     End Try
                     Try
                         If _indexGewicht = -1 Then
-                            pu_artikel.Gewicht = CSng(0.0)
+                            pu_artikel.Gewicht = 0
                         ElseIf String.IsNullOrEmpty(datensatzArray(_indexGewicht)) Then
-                            pu_artikel.Gewicht = CSng(0.0)
+                            pu_artikel.Gewicht = 0
                         ElseIf IsNumeric(datensatzArray(_indexGewicht)) = True Then
                             pu_artikel.Gewicht = CSng(datensatzArray(_indexGewicht))
                         Else
@@ -515,7 +515,7 @@ Partial Public Class bnArtikelImport
                         ' passes the limit. "0" is used only when the column is unmapped. The same
                         ' holds for the text fields with a length limit below.
                         If _indexHauptwarengruppe = -1 Then
-                            pu_artikel.Hauptwarengruppe = CStr(0)
+                            pu_artikel.Hauptwarengruppe = "0"
                         ElseIf datensatzArray(_indexHauptwarengruppe).Length <= 3 Then
                             pu_artikel.Hauptwarengruppe = datensatzArray(_indexHauptwarengruppe)
                         Else
@@ -535,7 +535,7 @@ Partial Public Class bnArtikelImport
                     End Try
                     Try
                         If _indexWarengruppe = -1 Then
-                            pu_artikel.Warengruppe = CStr(0)
+                            pu_artikel.Warengruppe = "0"
                         ElseIf datensatzArray(_indexWarengruppe).Length <= 10 Then
                             pu_artikel.Warengruppe = datensatzArray(_indexWarengruppe)
                         Else
@@ -683,9 +683,9 @@ Partial Public Class bnArtikelImport
                     End Try
                     Try
                         If _indexMindestverpackungsmenge = -1 Then
-                            pu_artikel.Mindestverpackungsmenge = CSng(0.0)
+                            pu_artikel.Mindestverpackungsmenge = 0
                         ElseIf String.IsNullOrEmpty(datensatzArray(_indexMindestverpackungsmenge)) Then
-                            pu_artikel.Mindestverpackungsmenge = CSng(0.0)
+                            pu_artikel.Mindestverpackungsmenge = 0
                         ElseIf IsNumeric(datensatzArray(_indexMindestverpackungsmenge)) = True Then
                             pu_artikel.Mindestverpackungsmenge = CSng(datensatzArray(_indexMindestverpackungsmenge))
                         Else
@@ -707,14 +707,14 @@ Partial Public Class bnArtikelImport
                         ' Textkennzeichen is 0 without a long text. With a long text it is 40 when
                         ' cbLangtextAdditivJa is checked and 30 otherwise.
                         If _indexLangtext = -1 Then
-                            pu_artikel.Textkennzeichen = CSng(0)
+                            pu_artikel.Textkennzeichen = 0
                         ElseIf _indexLangtext <> -1 And String.IsNullOrEmpty(datensatzArray(_indexLangtext)) Then
-                            pu_artikel.Textkennzeichen = CSng(0)
+                            pu_artikel.Textkennzeichen = 0
                         Else
                             If cbLangtextAdditivJa.Checked Then
-                                pu_artikel.Textkennzeichen = CSng(40)
+                                pu_artikel.Textkennzeichen = 40
                             Else
-                                pu_artikel.Textkennzeichen = CSng(30)
+                                pu_artikel.Textkennzeichen = 30
                             End If
 
                         End If
@@ -728,9 +728,9 @@ Partial Public Class bnArtikelImport
                         ' _cbherstellernummer. Langtext is assigned only when the row has a long
                         ' text.
                         If _indexLangtext = -1 Then
-                            pu_artikel.LangtextNr = CStr(0)
+                            pu_artikel.LangtextNr = "0"
                         ElseIf String.IsNullOrEmpty(datensatzArray(_indexLangtext)) And _indexLangtext <> -1 Then
-                            pu_artikel.LangtextNr = CStr(0)
+                            pu_artikel.LangtextNr = "0"
                         ElseIf _indexLangtext <> -1 Then
                             If _cbherstellernummer = False Then
                                 pu_artikel.LangtextNr = datensatzArray(_indexArtikelnummer)
@@ -860,9 +860,9 @@ Partial Public Class bnArtikelImport
                         ' The price unit defaults to 1, not 0, when the column is unmapped or the
                         ' cell is empty.
                         If _indexPreiseh = -1 Then
-                            pu_artikel.Preiseh = CSng(1)
+                            pu_artikel.Preiseh = 1
                         ElseIf String.IsNullOrEmpty(datensatzArray(_indexPreiseh)) Then
-                            pu_artikel.Preiseh = CSng(1)
+                            pu_artikel.Preiseh = 1
                         ElseIf IsNumeric(datensatzArray(_indexPreiseh)) = True Then
                             pu_artikel.Preiseh = CSng(datensatzArray(_indexPreiseh))
                         Else
@@ -1098,9 +1098,9 @@ Partial Public Class bnArtikelImport
                         ' The conversion factor defaults to 1, not 0, when the column is unmapped
                         ' or the cell is empty.
                         If _indexUmrechnungsfaktor = -1 Then
-                            pu_artikel.Umrechnungsfaktor = CDec(1)
+                            pu_artikel.Umrechnungsfaktor = 1
                         ElseIf String.IsNullOrEmpty(datensatzArray(_indexUmrechnungsfaktor)) Then
-                            pu_artikel.Umrechnungsfaktor = CDec(1)
+                            pu_artikel.Umrechnungsfaktor = 1
                         ElseIf IsNumeric(datensatzArray(_indexUmrechnungsfaktor)) = True Then
                             pu_artikel.Umrechnungsfaktor = CDec(datensatzArray(_indexUmrechnungsfaktor))
                         Else
