@@ -101,16 +101,8 @@ Partial Public Class bnArtikelImport
         Using sr As New System.IO.StreamReader(tb_csv.Text, System.Text.Encoding.Default)
 
             ' The whole text is read at once, so a bare line feed inside a record is still there for
-            ' the replacements below; the loop then ends after its first pass.
-            Dim strZeile As String = sr.ReadToEnd
-
-            While strZeile IsNot Nothing
-
-                sb.Append(strZeile)
-
-                strZeile = sr.ReadLine
-
-            End While
+            ' the replacements below.
+            sb.Append(sr.ReadToEnd)
 
         End Using
 
@@ -120,7 +112,6 @@ Partial Public Class bnArtikelImport
         sb.Replace(vbLf, " ")
         sb.Replace("ØØ", vbNewLine)
         sb.Replace("€", "EUR")
-        sb.Replace(Chr(34), Chr(34))
 
 
         ' The cleaned text goes to a new temp file, and Einlesen reads _datei, never the original
