@@ -354,7 +354,7 @@ Partial Public Class bnArtikelImport
                 If String.IsNullOrEmpty(artikeldatensatz.Lagermerker) Then
                     rs.Field("LagerMk") = String.Empty
                 Else
-                    rs.Field("LagerMk") = CStr(artikeldatensatz.Lagermerker.ToString())
+                    rs.Field("LagerMk") = artikeldatensatz.Lagermerker.ToString()
                 End If
             End If
             If _indexNettoPreis <> -1 Then
